@@ -1,0 +1,73 @@
+Namespace IPSwitcher
+Partial Class Switch
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BTEdit As System.Windows.Forms.Button
+    Friend WithEvents BTNew As System.Windows.Forms.Button
+    Friend WithEvents BTDelete As System.Windows.Forms.Button
+    Friend WithEvents BTClose As System.Windows.Forms.Button
+    Friend WithEvents BTInfo As System.Windows.Forms.Button
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents pin As System.Windows.Forms.ImageList
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
+    Friend WithEvents TaskBarMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents BTUtility As System.Windows.Forms.Button
+    Friend WithEvents BTExit As System.Windows.Forms.Button
+    Friend WithEvents BTtitle As System.Windows.Forms.Button
+    Friend WithEvents TabControlIP As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents BTExp As System.Windows.Forms.Button
+    Friend WithEvents PNLactivatelan As System.Windows.Forms.Panel
+    Friend WithEvents BTExport As System.Windows.Forms.Button
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents BTUndo As System.Windows.Forms.Button
+    Friend WithEvents BTForward As System.Windows.Forms.Button
+    Friend WithEvents BTSave As System.Windows.Forms.Button
+    Friend WithEvents BTMySett As System.Windows.Forms.Button
+    Friend WithEvents CBProxi As System.Windows.Forms.CheckBox
+    Friend WithEvents Proxiport As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Proxiserver As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents CBNic As System.Windows.Forms.ComboBox
+    Friend WithEvents PNLanname As System.Windows.Forms.Panel
+    Friend WithEvents RB2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Lanname As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents RB1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents PNLSettings As System.Windows.Forms.Panel
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents DNS2 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents DNS As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Gateway As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents SubNetMask As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents IPAddress As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents FDB As System.Windows.Forms.TabPage
+    Friend WithEvents Txtsuffix As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents CBSuff As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents CBNetBios As System.Windows.Forms.CheckBox
+    Friend WithEvents BTF2 As System.Windows.Forms.Button
+    Friend WithEvents BTF1 As System.Windows.Forms.Button
+    Friend WithEvents CBDrive2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Networkdriver2 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents CBDrive As System.Windows.Forms.ComboBox
+    Friend WithEvents Networkdriver As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents CBPrinter As System.Windows.Forms.ComboBox
+    Friend WithEvents BTUndo2 As System.Windows.Forms.Button
+    Friend WithEvents BTsave2 As System.Windows.Forms.Button
+    Friend WithEvents Wins2 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents CBWins As System.Windows.Forms.CheckBox
+    Friend WithEvents Wins As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents CBDefaultPrinter As System.Windows.Forms.CheckBox
+    Friend WithEvents CBNetworkpath2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CBNetworkpath As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+End Class
+End Namespace
