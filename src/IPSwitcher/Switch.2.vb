@@ -170,6 +170,14 @@ Partial Public Class Switch
 
 #Region "Move form"
 
+    Private Sub Switch_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        ' The negative of the grab point, so the grab point stays under the cursor while dragging.
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            mouseOffset = New Point(-e.X, -e.Y)
+            isMouseDown = True
+        End If
+    End Sub
+
     Private Sub Switch_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If isMouseDown Then
             Dim mousePos As Point = Control.MousePosition
@@ -480,7 +488,7 @@ Partial Public Class Switch
         If Not IPSwitch.IsValidIP(IPAddress.Text) Then
 
             ErrorProvider1.SetError(IPAddress, "*")
-            ' TxtError slots: 0 address, 1 mask, 2 gateway, 3 DNS, 4 DNS2.
+            ' TxtError slots: 0 address, 1 mask, 2 gateway, 3 DNS, 6 DNS2.
             TxtError(0) = "*"
         Else
             TxtError(0) = ""
@@ -531,9 +539,9 @@ Partial Public Class Switch
         ErrorProvider1.Clear()
         If Not IPSwitch.IsValidDns(DNS2.Text) Then
             ErrorProvider1.SetError(DNS2, "*")
-            TxtError(4) = "*"
+            TxtError(6) = "*"
         Else
-            TxtError(4) = ""
+            TxtError(6) = ""
         End If
     End Sub
 

@@ -510,8 +510,8 @@ Partial Public Class Switch
     Private Sub SaveTmp_Addsettings()
 
         If CBNetworkpath.Checked = True Then
-            ' The value is stored as drive item, "|", then path. For example, "Z:" with
-            ' "\\host\share" gives "Z:|\\host\share". An empty string means no mapping.
+            ' The value is stored as drive item, "|", then path. For example, "Z" with
+            ' "\\host\share" gives "Z|\\host\share". An empty string means no mapping.
             XmlTool.NetworkDrive = CBDrive.SelectedItem & "|" & Networkdriver.Text
         Else
             XmlTool.NetworkDrive = ""
@@ -710,7 +710,7 @@ Partial Public Class Switch
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
     'Event that give the possibility to read all that on txtsyntaxhelp
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    Private Sub txtSyntaxHelp_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtSyntaxHelp_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSyntaxHelp.TextChanged
         ' Moving the caret to the end and scrolling keeps appended output in view.
         txtSyntaxHelp.SelectionStart = Len(txtSyntaxHelp.Text)
         txtSyntaxHelp.ScrollToCaret()

@@ -78,13 +78,22 @@ Partial Public Class Switch
 #Region "Ip Scan"
 
     Private Sub SetupListviewColumns()
-
+        Column1.HeaderText = "IP Address"
+        Column2.HeaderText = "Time"
+        Column3.HeaderText = "TTL"
+        Column4.HeaderText = "Size"
+        Column5.HeaderText = "Host name"
+        Column6.HeaderText = "Status"
     End Sub
     Private Sub ScanButton_Click(sender As Object, e As EventArgs)
 
     End Sub
     Private Sub SetTextboxText(text As String)
-
+        If txtBox.InvokeRequired Then
+            txtBox.Invoke(New SetTextCallback(AddressOf SetTextboxText), New Object() {text})
+        Else
+            txtBox.Text = text
+        End If
     End Sub
     Public Delegate Sub SetResultsCallback(text2 As String, text3 As String, text4 As String, p3 As String, item As Integer)
     ''' <summary>
