@@ -498,17 +498,17 @@ Module IPSwitch
             ' Any existing mapping on the letter is removed first, forced and from the profile, so
             ' the new mapping does not fail on a letter in use.
             DisconnectDrive(driveLetter, True, True)
-            ' False keeps the mapping out of the user profile. Errors are swallowed; the COM
+            ' False keeps the mapping out of the user profile. Errors are swallowed; a COM
             ' object is released on both paths.
             net.MapNetworkDrive(driveLetter, networkPath, False)
-            If Not net Is Nothing Then
+            If Not net Is Nothing AndAlso Marshal.IsComObject(net) Then
                 'If is still active then release the COM object.
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(net)
                 'Dispose the object.
                 net = Nothing
             End If
         Catch ex As Exception
-            If Not net Is Nothing Then
+            If Not net Is Nothing AndAlso Marshal.IsComObject(net) Then
                 'If is still active then release the COM object.
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(net)
                 'Dispose the object.
@@ -519,12 +519,12 @@ Module IPSwitch
     Public Sub DisconnectDrive(ByVal driveLetter As String, ByVal willForce As Boolean, ByVal isPersistent As Boolean)
         Dim net As New WshNetwork()
         ' "Z:" exists only while the letter resolves; otherwise nothing is removed. A failed
-        ' removal propagates after the COM object is released.
+        ' removal propagates after a COM object is released.
         If Directory.Exists(driveLetter) Then
             Try
                 net.RemoveNetworkDrive(driveLetter, Convert.ToBoolean(willForce), Convert.ToBoolean(isPersistent))
             Finally
-                If Not net Is Nothing Then
+                If Not net Is Nothing AndAlso Marshal.IsComObject(net) Then
                     'If is still active then release the COM object.
                     System.Runtime.InteropServices.Marshal.ReleaseComObject(net)
                     'Dispose the object.
