@@ -243,7 +243,7 @@ Partial Class Switch
         Me.TabPage1.Size = New System.Drawing.Size(662, 334)
         Me.TabPage1.TabIndex = 12
         Me.TabPage1.Text = "Lan"
-        Me.LVIpswitcher.Columns.Add("", 40)
+        Me.LVIpswitcher.Columns.Add("", 22)
         Me.LVIpswitcher.Columns.Add("Lan", 600)
         '
         'LVIpswitcher
@@ -655,7 +655,7 @@ Partial Class Switch
         Me.BTsave2.Size = New System.Drawing.Size(100, 32)
         Me.BTsave2.TabIndex = 60
         Me.BTsave2.Text = "OK"
-        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.pnltrace, Me.pnlscan})
+        Me.TabPage3.Controls.AddRange(New System.Windows.Forms.Control() {Me.pnlscan, Me.pnltrace})
         '
         'TabPage3
         '
