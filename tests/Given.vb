@@ -1,0 +1,34 @@
+Imports System.Net.NetworkInformation
+
+''' <summary>What the tests start from: this machine's adapter that is up, and saved profiles.</summary>
+Friend Module Given
+    ''' <summary>The MAC, as GetNICNames writes it, of the first Ethernet or wireless adapter that is up.</summary>
+    Public Function UpMac() As String
+        Return NetworkInterface.GetAllNetworkInterfaces().First(Function(nic) nic.OperationalStatus = OperationalStatus.Up AndAlso
+            (nic.NetworkInterfaceType = NetworkInterfaceType.Ethernet OrElse nic.NetworkInterfaceType = NetworkInterfaceType.Wireless80211)).GetPhysicalAddress().ToString()
+    End Function
+
+    ''' <summary>The same MAC as the WMI stand-in keys it, AA:BB:CC:DD:EE:FF.</summary>
+    Public Function Applied() As Dictionary(Of String, Object)
+        Dim mac = UpMac()
+        Return System.Management.ManagementObject.Applied(String.Join(":", Enumerable.Range(0, 6).Select(Function(i) mac.Substring(2 * i, 2))))
+    End Function
+
+    ''' <summary>Saves a static profile on the up adapter through XmlTool, as Save does.</summary>
+    Public Sub SaveProfile(ByVal name As String, ByVal ip As String, Optional ByVal setUp As Action(Of XmlTool) = Nothing)
+        Dim tool As New XmlTool
+        tool.ReadXmlSettings(0, "")
+        tool.NicName = UpMac()
+        tool.IPAddress = ip
+        tool.SubNetMask = "255.255.255.0"
+        tool.Gateway = "192.168.5.1"
+        tool.Dns = "192.168.5.2"
+        If setUp IsNot Nothing Then setUp(tool)
+        IPSwitch.LanID = name
+        tool.AddLanSetting()
+    End Sub
+
+    Public Function Names(ByVal items As IEnumerable) As String()
+        Return items.Cast(Of Object)().Select(Function(item) CStr(CallByName(item, "Text", CallType.Get))).ToArray()
+    End Function
+End Module
