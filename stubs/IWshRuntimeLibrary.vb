@@ -53,9 +53,9 @@ Namespace IWshRuntimeLibrary
             keyPath = path.Substring(rootEnd + 1, valueStart - rootEnd - 1)
             valueName = path.Substring(valueStart + 1)
             Select Case path.Substring(0, rootEnd).ToUpperInvariant()
-                Case "HKLM", "HKEY_LOCAL_MACHINE"
+                Case "HKLM"
                     Return Registry.LocalMachine
-                Case "HKCU", "HKEY_CURRENT_USER"
+                Case "HKCU"
                     Return Registry.CurrentUser
             End Select
             Throw New ArgumentException("Invalid root in registry key """ & path & """.")
