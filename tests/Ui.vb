@@ -2,14 +2,13 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Plays the user for a test: a timer on the test's thread answers each message box the program
-''' opens (with Answer where the box offers it, else its first button) and keeps what it said, and
+''' opens (Yes where the box offers it, else its first button) and keeps what it said, and
 ''' fills the next file dialog with FileName. It also starts the form as the program does.
 ''' </summary>
 Friend NotInheritable Class Ui
     Implements IDisposable
 
     Public ReadOnly Messages As New List(Of String)
-    Public Answer As DialogResult = DialogResult.Yes
     Public FileName As String
     Private WithEvents Ticker As New Timer With {.Interval = 50, .Enabled = True}
     Private ReadOnly Opened As New List(Of IPSwitcher.Switch)
@@ -43,7 +42,7 @@ Friend NotInheritable Class Ui
                         Messages.Add(CStr(Field(form, "msgbox_text")))
                     End SyncLock
                     Dim buttons = CType(Field(form, "buttons"), Button()).Where(Function(b) b IsNot Nothing)
-                    Dim button = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answer.ToString()), buttons.First())
+                    Dim button = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes"), buttons.First())
                     button.PerformClick()
                 Case "DialogForm"
                     Answered.Add(form)
