@@ -110,6 +110,20 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub MySettingsFillsTheAdapterThatIsUp()
+        Using ui As New Ui
+            Dim form = ui.Open()
+            Dim shown = ui.Messages.Count
+            form.BTNew.PerformClick()
+            form.BTMySett.PerformClick()
+            Dim ip = UpNic().GetIPProperties()
+            Assert.Equal({UpMac() & "-" & UpNic().Description, UpAddress().Address.ToString(), UpAddress().IPv4Mask.ToString(), ip.GatewayAddresses(0).Address.ToString(), ip.DnsAddresses(0).ToString()},
+                         {form.CBNic.Text, form.IPAddress.Text, form.SubNetMask.Text, form.Gateway.Text, form.DNS.Text})
+            Assert.Equal(shown, ui.Messages.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditLoadsAProfileAndSaveReplacesIt()
         Using ui As New Ui
             SaveProfile("Office", "192.168.5.20", Sub(t) t.ProxiServer = "proxy.lan")

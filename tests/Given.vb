@@ -2,10 +2,20 @@ Imports System.Net.NetworkInformation
 
 ''' <summary>What the tests start from: this machine's adapter that is up, and saved profiles.</summary>
 Friend Module Given
-    ''' <summary>The MAC, as GetNICNames writes it, of the first Ethernet or wireless adapter that is up.</summary>
-    Public Function UpMac() As String
+    ''' <summary>The first Ethernet or wireless adapter that is up.</summary>
+    Public Function UpNic() As NetworkInterface
         Return NetworkInterface.GetAllNetworkInterfaces().First(Function(nic) nic.OperationalStatus = OperationalStatus.Up AndAlso
-            (nic.NetworkInterfaceType = NetworkInterfaceType.Ethernet OrElse nic.NetworkInterfaceType = NetworkInterfaceType.Wireless80211)).GetPhysicalAddress().ToString()
+            (nic.NetworkInterfaceType = NetworkInterfaceType.Ethernet OrElse nic.NetworkInterfaceType = NetworkInterfaceType.Wireless80211))
+    End Function
+
+    ''' <summary>The MAC of UpNic, as GetNICNames writes it.</summary>
+    Public Function UpMac() As String
+        Return UpNic().GetPhysicalAddress().ToString()
+    End Function
+
+    ''' <summary>The IPv4 address of UpNic, with its mask.</summary>
+    Public Function UpAddress() As UnicastIPAddressInformation
+        Return UpNic().GetIPProperties().UnicastAddresses.First(Function(a) a.Address.AddressFamily = Net.Sockets.AddressFamily.InterNetwork)
     End Function
 
     ''' <summary>The same MAC as the WMI stand-in keys it, AA:BB:CC:DD:EE:FF.</summary>

@@ -60,4 +60,16 @@ Public Class UtilityTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MyLanFillsTheRangeOfTheAdapterThatIsUp()
+        Using ui As New Ui
+            Dim form = OpenUtility(ui)
+            Dim shown = ui.Messages.Count
+            form.BTInfo2.PerformClick()
+            Dim network = Mid(UpAddress().Address.ToString(), 1, 9)
+            Assert.Equal({network & ".1", network & ".255"}, {form.FromIP.Text, form.ToIP.Text})
+            Assert.Equal(shown, ui.Messages.Count)
+        End Using
+    End Sub
+
 End Class

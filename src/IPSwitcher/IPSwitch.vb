@@ -419,7 +419,7 @@ Module IPSwitch
             For Each nic As NetworkInterface In interfaces
                 ' All properties.
                 Dim properties As IPInterfaceProperties = nic.GetIPProperties()
-                If nic.OperationalStatus.ToString = "Down" Then
+                If nic.OperationalStatus.ToString = "Down" Or nic.NetworkInterfaceType = NetworkInterfaceType.Loopback Then
                     Continue For
                 Else
                     MyNic = nic.GetPhysicalAddress.ToString & "-" & nic.Description
@@ -437,7 +437,8 @@ Module IPSwitch
                     End If
 
                     ' An adapter without a gateway throws here, and the catch below reports it.
-                    ' Only the first adapter that is not Down is read, because of the Exit Sub.
+                    ' Only the first adapter that is neither Down nor loopback is read, because of
+                    ' the Exit Sub.
                     MyGateway = nic.GetIPProperties.GatewayAddresses(0).Address.ToString
                     If nic.GetIPProperties.DnsAddresses.Count = 1 Then
                         MyDNS = nic.GetIPProperties.DnsAddresses(0).ToString
