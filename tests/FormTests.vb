@@ -110,6 +110,36 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub NewDhcpProfileKeepsOnlyTheAdditionalSettingsChosenForIt()
+        Using ui As New Ui
+            SaveProfile("Office", "192.168.5.20", Sub(t)
+                                                       t.NetworkDrive = "K|\\server\share"
+                                                       t.NetworkDrive2 = "L|\\server\other"
+                                                       t.CBPrinter = "StandInPrinter"
+                                                       t.Wins = "10.0.0.5"
+                                                       t.Wins2 = "10.0.0.6"
+                                                       t.Netbios = "Disable Netbios"
+                                                       t.DnsSuffix = "corp.example"
+                                                   End Sub)
+            Dim form = ui.Open()
+            Choose(form, "Office")
+            form.BTEdit.PerformClick()
+            form.BTUndo.PerformClick()
+            NewProfile(form, "Guest")
+            form.BTSave.PerformClick()
+            Assert.All({"Networkdrive", "Networkdrive2", "CBPrinter", "Wins", "Wins2", "Netbios", "DnsSuffix"}, Sub(e) Assert.Equal("", Lan("Guest").Element(e).Value))
+
+            NewProfile(form, "Cafe")
+            form.BTForward.PerformClick()
+            form.CBSuff.Checked = True
+            form.Txtsuffix.Text = "cafe.example"
+            form.BTsave2.PerformClick()
+            form.BTSave.PerformClick()
+            Assert.Equal("cafe.example", Lan("Cafe").Element("DnsSuffix").Value)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MySettingsFillsTheAdapterThatIsUp()
         Using ui As New Ui
             Dim form = ui.Open()

@@ -207,6 +207,7 @@ Partial Public Class Switch
                     XmlTool.ProxiServer = Proxiserver.Text
                     XmlTool.ProxiPort = Proxiport.Text
                 End If
+                SaveTmp_Addsettings()
                 XmlTool.AddLanSetting()
             Else
                 LanID = Lanname.Text
