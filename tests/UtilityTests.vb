@@ -72,4 +72,24 @@ Public Class UtilityTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BackAfterAScanBringsPingAndTraceBack()
+        Using ui As New Ui
+            Dim form = OpenUtility(ui)
+            form.FromIP.Text = "127.0.0.1"
+            form.ToIP.Text = "127.0.0.3"
+            form.BTscan.PerformClick()
+            Assert.True(Ui.Until(Function() form.BTscan.Text = "&Scan" AndAlso ui.Messages.Contains("Network scan completed")))
+            Assert.False(form.pnltrace.Visible)
+
+            form.BTUndo4.PerformClick()
+            Assert.True(form.pnlscan.Visible AndAlso form.pnltrace.Visible)
+            Assert.Equal(New Drawing.Point(10, 106), form.pnlscan.Location)
+            form.IPPing.Text = "127.0.0.1"
+            form.Interval.Value = 1
+            form.BTping.PerformClick()
+            Assert.StartsWith("Reply from127.0.0.1:", form.txtSyntaxHelp.Text)
+        End Using
+    End Sub
+
 End Class

@@ -308,7 +308,7 @@ Partial Public Class Switch
     End Sub
 #End Region
 
-    Private Sub BTUndo4_Click(sender As Object, e As EventArgs)
+    Private Sub BTUndo4_Click(sender As Object, e As EventArgs) Handles BTUndo4.Click
         ' Both conditions are evaluated. When both panels already show, the layout is redrawn and
         ' the profile buttons re-enabled; otherwise the scan panel is shown empty.
         If pnlscan.Visible = True And pnltrace.Visible = True Then

@@ -88,6 +88,7 @@ Partial Class Switch
         Me.ToIP = New System.Windows.Forms.MaskedTextBox()
         Me.BTscan = New System.Windows.Forms.Button()
         Me.BTInfo2 = New System.Windows.Forms.Button()
+        Me.BTUndo4 = New System.Windows.Forms.Button()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
         Me.Label14 = New System.Windows.Forms.Label()
         Me.PictureBox3 = New System.Windows.Forms.PictureBox()
@@ -749,7 +750,7 @@ Partial Class Switch
         Me.txtSyntaxHelp.Name = "txtSyntaxHelp"
         Me.txtSyntaxHelp.Size = New System.Drawing.Size(630, 130)
         Me.txtSyntaxHelp.TabIndex = 71
-        Me.pnlscan.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label13, Me.PictureBox1, Me.Label10, Me.FromIP, Me.Label11, Me.ToIP, Me.BTscan, Me.BTInfo2, Me.PictureBox2, Me.Label14, Me.PictureBox3, Me.Label15, Me.ResultsListbox})
+        Me.pnlscan.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label13, Me.PictureBox1, Me.Label10, Me.FromIP, Me.Label11, Me.ToIP, Me.BTscan, Me.BTInfo2, Me.BTUndo4, Me.PictureBox2, Me.Label14, Me.PictureBox3, Me.Label15, Me.ResultsListbox})
         '
         'pnlscan
         '
@@ -823,6 +824,16 @@ Partial Class Switch
         Me.BTInfo2.Size = New System.Drawing.Size(90, 30)
         Me.BTInfo2.TabIndex = 80
         Me.BTInfo2.Text = "My Lan"
+        '
+        'BTUndo4
+        '
+        Me.BTUndo4.Image = Global.My.Resources.flat_back
+        Me.BTUndo4.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.BTUndo4.Location = New System.Drawing.Point(540, 2)
+        Me.BTUndo4.Name = "BTUndo4"
+        Me.BTUndo4.Size = New System.Drawing.Size(100, 30)
+        Me.BTUndo4.TabIndex = 86
+        Me.BTUndo4.Text = "Back"
         '
         'PictureBox2
         '

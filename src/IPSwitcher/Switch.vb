@@ -36,6 +36,7 @@ Partial Public Class Switch
     Friend WithEvents pnlscan As System.Windows.Forms.Panel
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents BTInfo2 As System.Windows.Forms.Button
+    Friend WithEvents BTUndo4 As System.Windows.Forms.Button
     Friend WithEvents ResultsListbox As System.Windows.Forms.DataGridView
     Friend WithEvents BTscan As System.Windows.Forms.Button
     Friend WithEvents Label11 As System.Windows.Forms.Label
