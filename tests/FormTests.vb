@@ -281,6 +281,36 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub WindowButtonsOpenTheirSitesAndXCloses()
+        Using ui As New Ui
+            SaveProfile("Home", "DHCP")
+            Dim form = ui.Open()
+            ' A browser of the test's own, first on PATH, records each address it is given.
+            Dim browser = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "http:")).FullName
+            Dim visited = Path.Combine(browser, "visited")
+            For Each site In {"www.ipswitch-tools.example", "www.vendor.example"}
+                File.WriteAllText(Path.Combine(browser, site), "#!/bin/sh" & vbLf & "echo ""http://${0##*/}"" >> '" & visited & "'" & vbLf)
+                Process.Start("chmod", "+x '" & Path.Combine(browser, site) & "'").WaitForExit()
+            Next
+            Dim oldPath = Environment.GetEnvironmentVariable("PATH")
+            Environment.SetEnvironmentVariable("PATH", Path.GetDirectoryName(browser) & ":" & oldPath)
+            form.BTInfo.PerformClick()
+            Ui.Until(Function() File.Exists(visited))
+            form.BTtitle.PerformClick()
+            Ui.Until(Function() File.Exists(visited) AndAlso File.ReadAllLines(visited).Length = 2)
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+            Assert.Equal({"http://www.ipswitch-tools.example", "http://www.vendor.example"}, File.ReadAllLines(visited))
+
+            ' X closes the window and its tray icon, which selecting a profile shows.
+            Dim iconDisposed = False
+            AddHandler form.NotifyIcon1.Disposed, Sub() iconDisposed = True
+            Choose(form, "Home")
+            form.BTExit.PerformClick()
+            Assert.True(form.IsDisposed AndAlso iconDisposed)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DraggingMovesTheWindowByThePointersTravel()
         Using ui As New Ui
             Dim form = ui.Open()

@@ -78,10 +78,7 @@ Friend NotInheritable Class Ui
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' Mono's NotifyIcon does not join the form's components, so it is disposed here: left
-        ' to its finalizer after a balloon tip, it fails at exit.
         For Each form In Opened
-            form.NotifyIcon1.Dispose()
             form.Dispose()
         Next
         Ticker.Dispose()

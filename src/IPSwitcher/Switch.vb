@@ -21,9 +21,11 @@ Partial Public Class Switch
         Try
             ' The components container is Nothing when the designer created no container-tracked
             ' components. It is touched only when disposing is True, because on the finalizer path
-            ' other managed objects may already be gone.
+            ' other managed objects may already be gone. NotifyIcon1 is disposed beside it, as
+            ' Mono's NotifyIcon does not join the container it is created with.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
+                NotifyIcon1.Dispose()
             End If
         Finally
             MyBase.Dispose(disposing)
