@@ -146,8 +146,10 @@ Public Class FormTests
             Dim shown = ui.Messages.Count
             form.BTNew.PerformClick()
             form.BTMySett.PerformClick()
-            Dim ip = UpNic().GetIPProperties()
-            Assert.Equal({UpMac() & "-" & UpNic().Description, UpAddress().Address.ToString(), UpAddress().IPv4Mask.ToString(), ip.GatewayAddresses(0).Address.ToString(), ip.DnsAddresses(0).ToString()},
+            Dim nic = UpNic()
+            Dim ip = nic.GetIPProperties()
+            Dim address = UpAddress()
+            Assert.Equal({UpMac() & "-" & nic.Description, address.Address.ToString(), address.IPv4Mask.ToString(), ip.GatewayAddresses(0).Address.ToString(), ip.DnsAddresses(0).ToString()},
                          {form.CBNic.Text, form.IPAddress.Text, form.SubNetMask.Text, form.Gateway.Text, form.DNS.Text})
             Assert.Equal(shown, ui.Messages.Count)
         End Using

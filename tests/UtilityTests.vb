@@ -10,6 +10,14 @@ Public Class UtilityTests
         Return form
     End Function
 
+    ''' <summary>Scans 127.0.0.1-127.0.0.3 and waits until the scan has ended.</summary>
+    Private Shared Sub ScanLoopback(ByVal ui As Ui, ByVal form As IPSwitcher.Switch)
+        form.FromIP.Text = "127.0.0.1"
+        form.ToIP.Text = "127.0.0.3"
+        form.BTscan.PerformClick()
+        Assert.True(Ui.Until(Function() form.BTscan.Text = "&Scan" AndAlso ui.Messages.Contains("Network scan completed")))
+    End Sub
+
     <Fact>
     Public Sub PingCountsRepliesAndLoss()
         Using ui As New Ui
@@ -49,10 +57,7 @@ Public Class UtilityTests
             form.BTscan.PerformClick()
             Assert.Equal("Insert from IP address", ui.Messages.Last())
 
-            form.FromIP.Text = "127.0.0.1"
-            form.ToIP.Text = "127.0.0.3"
-            form.BTscan.PerformClick()
-            Assert.True(Ui.Until(Function() form.BTscan.Text = "&Scan" AndAlso ui.Messages.Contains("Network scan completed")))
+            ScanLoopback(ui, form)
             Dim rows = form.ResultsListbox.Rows.Cast(Of DataGridViewRow)()
             Assert.Equal({"127.0.0.1", "127.0.0.2", "127.0.0.3"}, rows.Select(Function(r) r.Cells(0).Value))
             Assert.All(rows, Sub(r) Assert.EndsWith(" ms", CStr(r.Cells(1).Value)))
@@ -76,10 +81,7 @@ Public Class UtilityTests
     Public Sub BackAfterAScanBringsPingAndTraceBack()
         Using ui As New Ui
             Dim form = OpenUtility(ui)
-            form.FromIP.Text = "127.0.0.1"
-            form.ToIP.Text = "127.0.0.3"
-            form.BTscan.PerformClick()
-            Assert.True(Ui.Until(Function() form.BTscan.Text = "&Scan" AndAlso ui.Messages.Contains("Network scan completed")))
+            ScanLoopback(ui, form)
             Assert.False(form.pnltrace.Visible)
 
             form.BTUndo4.PerformClick()
