@@ -192,6 +192,32 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub ProfilesStayBesideTheProgramWhateverTheWorkingFolder()
+        Using ui As New Ui
+            Dim programFolder = Environment.CurrentDirectory
+            Dim elsewhere = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+            Environment.CurrentDirectory = elsewhere
+            Try
+                ' A first run makes the empty file, then a new profile, an edit and a delete.
+                SaveProfile("Office", "192.168.5.20")
+                Dim form = ui.Open()
+                NewProfile(form, "Home")
+                form.BTSave.PerformClick()
+                Dim tool As New XmlTool With {.IPAddress = "192.168.5.21"}
+                IPSwitch.LanID = "Office"
+                tool.EditLanSetting()
+                Choose(form, "Home")
+                form.BTDelete.PerformClick()
+            Finally
+                Environment.CurrentDirectory = programFolder
+            End Try
+            Assert.Equal({"Office"}, Saved().Root.Elements("Lan").Select(Function(l) l.Element("Name").Value))
+            Assert.Equal("192.168.5.21", Lan("Office").Element("IPAddress").Value)
+            Assert.Empty(Directory.GetFiles(elsewhere))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DoubleClickAppliesAStaticProfile()
         Using ui As New Ui
             Const Tcpip = "System\CurrentControlSet\Services\TCPIP\Parameters"

@@ -34,7 +34,7 @@ Public Class XmlTool
         If System.IO.File.Exists(strPtah) Then
             Return True
         Else
-            Dim writer As New XmlTextWriter("LanSettings.xml", System.Text.Encoding.UTF8)
+            Dim writer As New XmlTextWriter(strPtah, System.Text.Encoding.UTF8)
             ' ... Write XML declaration.
             writer.WriteStartDocument(True)
             ' ... Use indentation.
@@ -254,7 +254,7 @@ Public Class XmlTool
             Next
 
             ' Salva il documento XmlDocument
-            XmlDoc.Save("LanSettings.xml")
+            XmlDoc.Save(App_Path() & "LanSettings.xml")
             MessageBox.Show("Your settings are correctly saved", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
@@ -291,7 +291,7 @@ Public Class XmlTool
                     NodeIterator.AppendChild(DnsSuffixElement)
                     XmlDoc.DocumentElement.AppendChild(NodeIterator)
 
-                    XmlDoc.Save("LanSettings.xml")
+                    XmlDoc.Save(App_Path() & "LanSettings.xml")
 
                 End If
 
@@ -322,7 +322,7 @@ Public Class XmlTool
                     NodeIterator.ParentNode.RemoveChild(NodeIterator)
                 End If
             Next
-            XmlDoc.Save("LanSettings.xml")
+            XmlDoc.Save(App_Path() & "LanSettings.xml")
             If TipoOp = True Then
                 MessageBox.Show("Your settings are correctly deleted", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
