@@ -18,7 +18,7 @@ Public Class FormTests
     End Sub
 
     Private Shared Sub Choose(ByVal form As IPSwitcher.Switch, ByVal name As String)
-        form.LVIpswitcher.Items.Cast(Of ListViewItem)().Single(Function(item) item.Text = name).Selected = True
+        form.LVIpswitcher.Items.Cast(Of ListViewItem)().First(Function(item) item.Text = name).Selected = True
     End Sub
 
     <Fact>
@@ -175,12 +175,14 @@ Public Class FormTests
     <Fact>
     Public Sub DeleteRemovesTheChosenProfile()
         Using ui As New Ui
+            ' The name is saved twice, and Delete removes both.
             SaveProfile("Office", "192.168.5.20")
             SaveProfile("Home", "DHCP")
+            SaveProfile("Office", "192.168.5.21")
             Dim form = ui.Open()
             Choose(form, "Office")
             form.BTDelete.PerformClick()
-            Assert.Equal({"Do you want to delete profile: Office?", "Your settings are correctly deleted"}, ui.Messages.Skip(3))
+            Assert.Equal({"Do you want to delete profile: Office?", "Your settings are correctly deleted"}, ui.Messages.Skip(4))
             Assert.Equal({"Home"}, Saved().Root.Elements("Lan").Select(Function(l) l.Element("Name").Value))
             Assert.Equal({"Home"}, Names(form.LVIpswitcher.Items))
 

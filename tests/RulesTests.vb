@@ -50,6 +50,11 @@ Public Class RulesTests
             tool.ImportXML("LanSettings.xml", names)
             Assert.Equal({"a", "b", "c"}, names)
             Assert.Equal({"10.0.0.3", "c.example"}, {tool.IPAddress, tool.DnsSuffix})
+
+            ' A file with no profile leaves no name from the last read.
+            File.WriteAllText("LanSettings.xml", "<Table />")
+            tool.ImportXML("LanSettings.xml", names)
+            Assert.Equal(New String() {Nothing}, names)
         End Using
     End Sub
 

@@ -276,7 +276,8 @@ Public Class XmlTool
             XmlDoc.Load(App_Path() & "LanSettings.xml")
             Dim NodeIterator As XmlNode
             NodeIterator = XmlDoc.DocumentElement
-            For Each NodeIterator In NodeIterator.ChildNodes
+            ' A copy of the list, because moving a node ends a walk of the live one.
+            For Each NodeIterator In NodeIterator.ChildNodes.Cast(Of XmlNode)().ToList()
 
                 If LanID = DirectCast(DirectCast(NodeIterator, XmlElement).FirstChild, XmlElement).InnerText Then
 
@@ -315,7 +316,8 @@ Public Class XmlTool
             XmlDoc.XmlResolver = Nothing
             XmlDoc.Load(App_Path() & "LanSettings.xml")
             NodeIterator = XmlDoc.DocumentElement
-            For Each NodeIterator In NodeIterator.ChildNodes
+            ' A copy of the list, because removing a node ends a walk of the live one.
+            For Each NodeIterator In NodeIterator.ChildNodes.Cast(Of XmlNode)().ToList()
                 ' FirstChild.FirstChild is the text node inside Name, so a Lan with an empty Name
                 ' throws here.
                 If NodeIterator.FirstChild.FirstChild.InnerText = LanID Then
@@ -357,7 +359,7 @@ Public Class XmlTool
             XmlNav.MoveToRoot()
             XmlIter = XmlNav.Select("descendant::" & "Lan")
             ' With no Lan elements, Names keeps one slot holding Nothing.
-            Names(0) = Nothing
+            ReDim Names(0)
 
             Do While XmlIter.MoveNext
                 ' Grows by one slot per profile, so n profiles mean n reallocations.
