@@ -16,6 +16,10 @@ Public Class UtilityTests
         form.ToIP.Text = "127.0.0.3"
         form.BTscan.PerformClick()
         Assert.True(Ui.Until(Function() form.BTscan.Text = "&Scan" AndAlso ui.Messages.Contains("Network scan completed")))
+        ' One scan runs, so it ends once.
+        Threading.Thread.Sleep(500)
+        Application.DoEvents()
+        Assert.Single(ui.Messages, "Network scan completed")
     End Sub
 
     <Fact>
@@ -54,6 +58,10 @@ Public Class UtilityTests
     Public Sub ScanFillsOneRowPerAddress()
         Using ui As New Ui
             Dim form = OpenUtility(ui)
+            form.BTscan.PerformClick()
+            Assert.Equal("Insert from IP address", ui.Messages.Last())
+            form.FromIP.Text = "127.0.0"
+            form.ToIP.Text = "127.0.0.3"
             form.BTscan.PerformClick()
             Assert.Equal("Insert from IP address", ui.Messages.Last())
 

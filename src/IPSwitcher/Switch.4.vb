@@ -171,7 +171,6 @@ Partial Public Class Switch
         SetTextboxText("")
         ' Set the scan button to be enabled and the text value
         SetScanButtonText("&Scan")
-        myThread.Abort()
         myThread = Nothing
         MessageBox.Show("Network scan completed", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
@@ -248,11 +247,11 @@ Partial Public Class Switch
     ''' </summary>
     Private Sub BTscan_Click_1(sender As Object, e As EventArgs) Handles BTscan.Click
         Tools2_attiva()
-        ' A zero from RequireField stops here, before any Split or octet parsing.
-        If (RequireField(FromIP.Text) = 0) Then
+        ' An empty or invalid address stops here, before any Split or octet parsing.
+        If (RequireField(FromIP.Text) = 0) Or Not IsValidIP(FromIP.Text) Then
             MessageBox.Show("Insert from IP address", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
-        ElseIf (RequireField(ToIP.Text)) = 0 Then
+        ElseIf (RequireField(ToIP.Text)) = 0 Or Not IsValidIP(ToIP.Text) Then
             MessageBox.Show("Insert Insert to IP address", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End If
@@ -278,8 +277,6 @@ Partial Public Class Switch
                 ResultsListbox.Rows.Add(VarIpMask & "." & x)
             Next x
 
-            ' Start the thread pool operation
-            System.Threading.ThreadPool.QueueUserWorkItem(AddressOf ScanIPAddresses)
             myThread.Start()
 
             ' Set the scan button to be enabled and the text value
