@@ -79,7 +79,7 @@ Public Class UtilityTests
             Dim form = OpenUtility(ui)
             Dim shown = ui.Messages.Count
             form.BTInfo2.PerformClick()
-            Dim network = Mid(UpAddress().Address.ToString(), 1, 9)
+            Dim network = String.Join(".", UpAddress().Address.GetAddressBytes().Take(3))
             Assert.Equal({network & ".1", network & ".255"}, {form.FromIP.Text, form.ToIP.Text})
             Assert.Equal(shown, ui.Messages.Count)
         End Using

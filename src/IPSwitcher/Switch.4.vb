@@ -233,8 +233,8 @@ Partial Public Class Switch
         Try
             Tools2_attiva()
             MyLanSetting()
-            FromIP.Text = Mid(MyIpaddress, 1, 9) & ".1"
-            ToIP.Text = Mid(MyIpaddress, 1, 9) & ".255"
+            FromIP.Text = String.Join(".", Split(MyIpaddress, ".").Take(3)) & ".1"
+            ToIP.Text = String.Join(".", Split(MyIpaddress, ".").Take(3)) & ".255"
         Catch ex As Exception
             MessageBox.Show(ex.Message, "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
