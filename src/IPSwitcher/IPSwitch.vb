@@ -442,6 +442,7 @@ Module IPSwitch
                     MyGateway = nic.GetIPProperties.GatewayAddresses(0).Address.ToString
                     If nic.GetIPProperties.DnsAddresses.Count = 1 Then
                         MyDNS = nic.GetIPProperties.DnsAddresses(0).ToString
+                        MyDNS2 = ""
                     Else
                         MyDNS = nic.GetIPProperties.DnsAddresses(0).ToString
                         MyDNS2 = nic.GetIPProperties.DnsAddresses(1).ToString
@@ -499,9 +500,9 @@ Module IPSwitch
             ' Any existing mapping on the letter is removed first, forced and from the profile, so
             ' the new mapping does not fail on a letter in use.
             DisconnectDrive(driveLetter, True, True)
-            ' False keeps the mapping out of the user profile. Errors are swallowed; a COM
+            ' isPersistent keeps the mapping in the user profile. Errors are swallowed; a COM
             ' object is released on both paths.
-            net.MapNetworkDrive(driveLetter, networkPath, False)
+            net.MapNetworkDrive(driveLetter, networkPath, isPersistent)
             If Not net Is Nothing AndAlso Marshal.IsComObject(net) Then
                 'If is still active then release the COM object.
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(net)
@@ -569,6 +570,8 @@ Module IPSwitch
             oPingRep = oPing.Send(IPAddress, timeout, buffer, oPingOpt)
             If oPingRep.Status = IPStatus.Success Then
                 result.IsAvailable = True
+                result.ErrorMsg = ""
+                result.Ex = Nothing
                 result.Pbytes = oPingRep.Buffer.Length
                 result.PTTl = oPingRep.Options.Ttl
             Else
@@ -647,7 +650,7 @@ Module IPSwitch
             Console.WriteLine("Properties: ")
             Console.Write("|DNS Addresses: ")
             Dim address As IPAddress
-            For Each address In properties.DhcpServerAddresses
+            For Each address In properties.DnsAddresses
                 Console.Write("{0} ", address)
             Next
             'All networking interface components will display
@@ -795,7 +798,7 @@ Module IPSwitch
             ErrInfo = Ex.Message
         End Try
     End Function
-    Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByVal ErrInfo As String = "") As Boolean
+    Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByRef ErrInfo As String = "") As Boolean
         Dim bAns As Boolean = False
         Dim objReader As StreamWriter
         Try
