@@ -582,17 +582,19 @@ Partial Public Class Switch
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
     Private Sub BTF1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTF1.Click
         'espongo la Dialog
-        Me.FolderBrowserDialog1.ShowDialog()
-        'Visualizzo il path della cartella scelta
-        Me.Networkdriver.Text = FolderBrowserDialog1.SelectedPath
+        If Me.FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+            'Visualizzo il path della cartella scelta
+            Me.Networkdriver.Text = FolderBrowserDialog1.SelectedPath
+        End If
     End Sub
 
 
     Private Sub BTF2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTF2.Click
         'espongo la Dialog
-        Me.FolderBrowserDialog1.ShowDialog()
-        'Visualizzo il path della cartella scelta
-        Me.Networkdriver2.Text = FolderBrowserDialog1.SelectedPath
+        If Me.FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+            'Visualizzo il path della cartella scelta
+            Me.Networkdriver2.Text = FolderBrowserDialog1.SelectedPath
+        End If
     End Sub
 
 
@@ -850,6 +852,7 @@ Partial Public Class Switch
                     s.Append(ChrW(c))
                     c = sr.Read
                 End While
+                myprocess.Close()
 
                 ' Trace output is appended to earlier text, while ping clears the box first.
                 txtSyntaxHelp.Text &= s.ToString

@@ -166,8 +166,8 @@ Public Class XmlTool
 #Region "UPDATE XML"
     ''' <summary>
     ''' Rewrites the matching child elements of every Lan whose Name equals LanID. Children missing
-    ''' from the file stay missing, and Name itself is never changed. Any exception falls through to
-    ''' UpdateXml.
+    ''' from the file stay missing, and Name itself is never changed. Any exception is shown, then
+    ''' falls through to UpdateXml.
     ''' </summary>
     Public Sub EditLanSetting()
 
@@ -259,6 +259,7 @@ Public Class XmlTool
 
         Catch ex As Exception
             ' Gestisci l'errore qui...
+            MessageBox.Show("An error occured: " + ex.Message)
 
             UpdateXml()
         End Try
