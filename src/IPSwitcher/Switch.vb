@@ -68,7 +68,6 @@ Partial Public Class Switch
     Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
 
-    ' ----------------------------- edit IL --------------------------- //
     Private XmlTool As XmlTool = New XmlTool
     ''' <summary>
     ''' These three controls are created when the form is constructed, not by the designer. They are
@@ -86,7 +85,6 @@ Partial Public Class Switch
     ''' Starts False, so no drag state is in effect before the first press.
     ''' </summary>
     Private isMouseDown As Boolean = False
-    '-------------------------------------------------------------------//
 
     Public TxtError(7) As String
 
