@@ -612,7 +612,7 @@ Module IPSwitch
     'is not supported (throws NotImplementedException)
     'See https://bugzilla.novell.com/show_bug.cgi?id=571832  
     Public Function DetectMono() As Boolean
-        ' The result gates the Speed and IPv6 output in EnableNetBios.
+        ' The result gates the Speed and IPv6 output in PrintInterfaceInformation.
         Select Case Environment.OSVersion.Platform
             Case PlatformID.Unix, CType(128, PlatformID)
                 Return True
@@ -622,10 +622,9 @@ Module IPSwitch
     End Function
 
     ''' <summary>
-    ''' Despite its name, this only writes a report of every adapter to the console and changes no
-    ''' setting.
+    ''' Writes a report of every adapter to the console and changes no setting.
     ''' </summary>
-    Function EnableNetBios()
+    Function PrintInterfaceInformation()
         Dim bMono As Boolean = DetectMono()
         ' Get information about the current machine's network settings.
         Dim computerProperties As IPGlobalProperties

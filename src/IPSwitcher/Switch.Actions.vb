@@ -235,7 +235,7 @@ Partial Public Class Switch
 
         'Visualizzo
         Call Draw_Panel()
-        'refresh listview1
+        'refresh LVIpswitcher
         LVIpswitcher.Items.Clear()
         ' The list was cleared just above, so Add_Lan rebuilds it rather than appending
         ' duplicates.
@@ -284,9 +284,9 @@ Partial Public Class Switch
 
     End Sub
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    'Event that Change the set ip from the Listview1
+    'Event that Change the set ip from LVIpswitcher
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    Private Sub ListView1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LVIpswitcher.DoubleClick
+    Private Sub LVIpswitcher_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LVIpswitcher.DoubleClick
         Dim i As Integer
 
         ' Each selected profile is read and applied in turn.
@@ -444,9 +444,9 @@ Partial Public Class Switch
         BTDelete.Enabled = False
     End Sub
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    'Event that Populate ComputerPath combo 
+    'Event that enables the first network drive boxes
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    Private Sub CBCompname_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBNetworkpath.CheckedChanged
+    Private Sub CBNetworkpath_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBNetworkpath.CheckedChanged
         If CBNetworkpath.Checked = True Then
             CBDrive.Enabled = True
             Networkdriver.Enabled = True
@@ -460,9 +460,9 @@ Partial Public Class Switch
     End Sub
 
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    'Event that Populate Workgroup path combo
+    'Event that enables the second network drive boxes
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    Private Sub CBWorkgroup_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBNetworkpath2.CheckedChanged
+    Private Sub CBNetworkpath2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBNetworkpath2.CheckedChanged
         If CBNetworkpath2.Checked = True Then
             CBDrive2.Enabled = True
             Networkdriver2.Enabled = True
@@ -661,7 +661,7 @@ Partial Public Class Switch
 
 
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    'Event that set option while you switch the item on listview1 and waiting for an option allows you to modify or eliminate the node
+    'Event that set option while you switch the item on LVIpswitcher and waiting for an option allows you to modify or eliminate the node
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
 
     Private Sub LVIpswitcher_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles LVIpswitcher.ItemSelectionChanged
@@ -757,10 +757,10 @@ Partial Public Class Switch
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
     'Event thaat release the scan go and trace
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTUtility.Click
+    Private Sub BTUtility_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTUtility.Click
 
         ' Both panels being visible means the utility view is open, so the button leaves it. After
-        ' a trace or ping, Tools1_attiva has hidden pnlscan, so the next press restores both
+        ' a trace or ping, ShowTracePanel has hidden pnlscan, so the next press restores both
         ' panels instead of leaving.
         If pnlscan.Visible = True And pnltrace.Visible = True Then
 
@@ -824,7 +824,7 @@ Partial Public Class Switch
         Dim s As System.Text.StringBuilder 'Create a new object to store the content of the message
         Dim sr As System.IO.StreamReader    'Create a reader
         Dim c As Integer
-            Tools1_attiva()
+            ShowTracePanel()
 
             '@@@@@@@@
             'Start the trace on ipaddress
@@ -867,7 +867,7 @@ Partial Public Class Switch
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
     'Setup the traceroute pannel
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    Private Sub Tools1_attiva()
+    Private Sub ShowTracePanel()
         pnlscan.Visible = False
         pnltrace.Height = 280
         txtSyntaxHelp.Visible = True
@@ -876,9 +876,9 @@ Partial Public Class Switch
         txtSyntaxHelp.Location = New Point(2, 74)
     End Sub
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    'Setup the ping pannel
+    'Setup the scan pannel
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
-    Private Sub Tools2_attiva()
+    Private Sub ShowScanPanel()
         pnltrace.Visible = False
         pnlscan.Height = 280
         ResultsListbox.Visible = True
@@ -895,12 +895,12 @@ Partial Public Class Switch
         Dim IP As String
         Dim TrHost As Integer = 0
         Dim Percent As Integer = 0
-        ' Ping output also goes to txtSyntaxHelp, because Tools1_attiva is the layout called here,
-        ' not Tools2_attiva.
+        ' Ping output also goes to txtSyntaxHelp, because ShowTracePanel is the layout called here,
+        ' not ShowScanPanel.
         txtSyntaxHelp.Text = ""
         IP = ""
         'Attiva il pannello giusto
-        Tools1_attiva()
+        ShowTracePanel()
 
         BTping.Cursor = Cursors.WaitCursor
         '@@@@@@@@@@@@@

@@ -7,7 +7,7 @@ Partial Public Class Switch
     ''' Exports the profile file to a path the user picks. The dialog opens on the desktop and asks
     ''' before overwriting an existing file.
     ''' </summary>
-    Private Sub Save_Click_1(sender As System.Object, e As System.EventArgs) Handles BTExport.Click
+    Private Sub BTExport_Click(sender As System.Object, e As System.EventArgs) Handles BTExport.Click
         Dim saveFileDialog As New SaveFileDialog
         Try
             Dim myPath = App_Path() & "LanSettings.xml"
@@ -229,9 +229,9 @@ Partial Public Class Switch
             TxtError(0) = ""
         End If
     End Sub
-    Private Sub BTInfo2_Click_1(sender As Object, e As EventArgs) Handles BTInfo2.Click
+    Private Sub BTInfo2_Click(sender As Object, e As EventArgs) Handles BTInfo2.Click
         Try
-            Tools2_attiva()
+            ShowScanPanel()
             MyLanSetting()
             FromIP.Text = String.Join(".", Split(MyIpaddress, ".").Take(3)) & ".1"
             ToIP.Text = String.Join(".", Split(MyIpaddress, ".").Take(3)) & ".255"
@@ -245,8 +245,8 @@ Partial Public Class Switch
     ''' The button text doubles as the state: "&amp;Scan" starts a scan, anything else cancels. The
     ''' same literal is set again when the scan ends, so both places must match.
     ''' </summary>
-    Private Sub BTscan_Click_1(sender As Object, e As EventArgs) Handles BTscan.Click
-        Tools2_attiva()
+    Private Sub BTscan_Click(sender As Object, e As EventArgs) Handles BTscan.Click
+        ShowScanPanel()
         ' An empty or invalid address stops here, before any Split or octet parsing.
         If (RequireField(FromIP.Text) = 0) Or Not IsValidIP(FromIP.Text) Then
             MessageBox.Show("Insert from IP address", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Error)

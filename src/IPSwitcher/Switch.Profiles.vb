@@ -157,7 +157,7 @@ Partial Public Class Switch
         Lanname.Focus()
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As System.EventArgs) Handles BTClose.Click
+    Private Sub BTClose_Click(sender As Object, e As System.EventArgs) Handles BTClose.Click
         'Call Sub
         Minimize_Me()
     End Sub
