@@ -80,7 +80,7 @@ Public Class FormTests
             form.IPAddress.Text = "192.168.5.20"
             form.SubNetMask.Text = "255.255.255.0"
             form.BTForward.PerformClick()
-            Assert.Same(form.FDB, form.TabControlIP.SelectedTab)
+            Assert.Same(form.TabPageAdditional, form.TabControlIP.SelectedTab)
             form.CBNetworkpath.Checked = True
             form.CBDrive.SelectedItem = "K"
             form.Networkdriver.Text = "\\server\share"
@@ -304,7 +304,7 @@ Public Class FormTests
             Assert.Equal("Your settings are correctly saved", ui.Messages.Last())
 
             File.WriteAllText(ui.FileName, "<Table><Lan><Name>Home</Name></Lan></Table>")
-            form.BTExp.PerformClick()
+            form.BTImport.PerformClick()
             Assert.Equal("<Table><Lan><Name>Home</Name></Lan></Table>", File.ReadAllText("LanSettings.xml"))
             Assert.StartsWith("Your settings are correctly restored.", ui.Messages.Last())
         End Using

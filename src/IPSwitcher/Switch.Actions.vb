@@ -412,7 +412,7 @@ Partial Public Class Switch
         'Disabilito la tab
         Call HideTabPage(TabPage2)
         'Srotolo la tabtorage
-        Call ShowTabPage(FDB)
+        Call ShowTabPage(TabPageAdditional)
     End Sub
 
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
@@ -436,7 +436,7 @@ Partial Public Class Switch
     '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
     Private Sub BTUndo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTUndo2.Click
         'Disabilito
-        Call HideTabPage(FDB)
+        Call HideTabPage(TabPageAdditional)
         'Srotolo la tabtorage
         Call ShowTabPage(TabPage2)
 
@@ -562,7 +562,7 @@ Partial Public Class Switch
         ' calls AddLanSetting.
         SaveTmp_Addsettings()
         'Disabilito
-        Call HideTabPage(FDB)
+        Call HideTabPage(TabPageAdditional)
         'Srotolo la tabtorage
         Call ShowTabPage(TabPage2)
 

@@ -17,7 +17,7 @@ Partial Class Switch
         Me.BTDelete = New System.Windows.Forms.Button()
         Me.BTUtility = New System.Windows.Forms.Button()
         Me.BTExport = New System.Windows.Forms.Button()
-        Me.BTExp = New System.Windows.Forms.Button()
+        Me.BTImport = New System.Windows.Forms.Button()
         Me.TabControlIP = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.LVIpswitcher = New System.Windows.Forms.ListView()
@@ -46,7 +46,7 @@ Partial Class Switch
         Me.BTForward = New System.Windows.Forms.Button()
         Me.BTUndo = New System.Windows.Forms.Button()
         Me.BTSave = New System.Windows.Forms.Button()
-        Me.FDB = New System.Windows.Forms.TabPage()
+        Me.TabPageAdditional = New System.Windows.Forms.TabPage()
         Me.CBNetworkpath = New System.Windows.Forms.CheckBox()
         Me.CBDrive = New System.Windows.Forms.ComboBox()
         Me.Networkdriver = New System.Windows.Forms.MaskedTextBox()
@@ -112,7 +112,7 @@ Partial Class Switch
         Me.TabPage2.SuspendLayout()
         Me.PNLanname.SuspendLayout()
         Me.PNLSettings.SuspendLayout()
-        Me.FDB.SuspendLayout()
+        Me.TabPageAdditional.SuspendLayout()
         Me.TabPage3.SuspendLayout()
         Me.pnltrace.SuspendLayout()
         Me.pnlscan.SuspendLayout()
@@ -158,7 +158,7 @@ Partial Class Switch
         Me.BTExit.Size = New System.Drawing.Size(30, 30)
         Me.BTExit.TabIndex = 3
         Me.BTExit.Text = "X"
-        Me.PNLactivatelan.Controls.AddRange(New System.Windows.Forms.Control() {Me.BTNew, Me.BTEdit, Me.BTDelete, Me.BTUtility, Me.BTExport, Me.BTExp})
+        Me.PNLactivatelan.Controls.AddRange(New System.Windows.Forms.Control() {Me.BTNew, Me.BTEdit, Me.BTDelete, Me.BTUtility, Me.BTExport, Me.BTImport})
         '
         'PNLactivatelan
         '
@@ -217,16 +217,16 @@ Partial Class Switch
         Me.BTExport.TabIndex = 9
         Me.BTExport.Text = "Export"
         '
-        'BTExp
+        'BTImport
         '
-        Me.BTExp.Image = Global.My.Resources.flat_import
-        Me.BTExp.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.BTExp.Location = New System.Drawing.Point(570, 4)
-        Me.BTExp.Name = "BTExp"
-        Me.BTExp.Size = New System.Drawing.Size(105, 32)
-        Me.BTExp.TabIndex = 10
-        Me.BTExp.Text = "Import"
-        Me.TabControlIP.Controls.AddRange(New System.Windows.Forms.Control() {Me.TabPage1, Me.TabPage2, Me.FDB, Me.TabPage3})
+        Me.BTImport.Image = Global.My.Resources.flat_import
+        Me.BTImport.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.BTImport.Location = New System.Drawing.Point(570, 4)
+        Me.BTImport.Name = "BTImport"
+        Me.BTImport.Size = New System.Drawing.Size(105, 32)
+        Me.BTImport.TabIndex = 10
+        Me.BTImport.Text = "Import"
+        Me.TabControlIP.Controls.AddRange(New System.Windows.Forms.Control() {Me.TabPage1, Me.TabPage2, Me.TabPageAdditional, Me.TabPage3})
         '
         'TabControlIP
         '
@@ -463,15 +463,15 @@ Partial Class Switch
         Me.BTSave.Size = New System.Drawing.Size(100, 32)
         Me.BTSave.TabIndex = 38
         Me.BTSave.Text = "Save"
-        Me.FDB.Controls.AddRange(New System.Windows.Forms.Control() {Me.CBNetworkpath, Me.CBDrive, Me.Networkdriver, Me.BTF1, Me.CBNetworkpath2, Me.CBDrive2, Me.Networkdriver2, Me.BTF2, Me.CBDefaultPrinter, Me.CBPrinter, Me.CBWins, Me.Wins, Me.Wins2, Me.CBNetBios, Me.RadioButton1, Me.RadioButton2, Me.RadioButton3, Me.CBSuff, Me.Txtsuffix, Me.BTUndo2, Me.BTsave2})
+        Me.TabPageAdditional.Controls.AddRange(New System.Windows.Forms.Control() {Me.CBNetworkpath, Me.CBDrive, Me.Networkdriver, Me.BTF1, Me.CBNetworkpath2, Me.CBDrive2, Me.Networkdriver2, Me.BTF2, Me.CBDefaultPrinter, Me.CBPrinter, Me.CBWins, Me.Wins, Me.Wins2, Me.CBNetBios, Me.RadioButton1, Me.RadioButton2, Me.RadioButton3, Me.CBSuff, Me.Txtsuffix, Me.BTUndo2, Me.BTsave2})
         '
-        'FDB
+        'TabPageAdditional
         '
-        Me.FDB.Location = New System.Drawing.Point(4, 22)
-        Me.FDB.Name = "FDB"
-        Me.FDB.Size = New System.Drawing.Size(662, 334)
-        Me.FDB.TabIndex = 39
-        Me.FDB.Text = "Additional settings"
+        Me.TabPageAdditional.Location = New System.Drawing.Point(4, 22)
+        Me.TabPageAdditional.Name = "TabPageAdditional"
+        Me.TabPageAdditional.Size = New System.Drawing.Size(662, 334)
+        Me.TabPageAdditional.TabIndex = 39
+        Me.TabPageAdditional.Text = "Additional settings"
         '
         'CBNetworkpath
         '
@@ -926,7 +926,7 @@ Partial Class Switch
         Me.PNLanname.PerformLayout()
         Me.PNLSettings.ResumeLayout(False)
         Me.PNLSettings.PerformLayout()
-        Me.FDB.ResumeLayout(False)
+        Me.TabPageAdditional.ResumeLayout(False)
         Me.TabPage3.ResumeLayout(False)
         Me.pnltrace.ResumeLayout(False)
         Me.pnltrace.PerformLayout()
@@ -952,7 +952,7 @@ Partial Class Switch
     Friend WithEvents BTtitle As System.Windows.Forms.Button
     Friend WithEvents TabControlIP As System.Windows.Forms.TabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
-    Friend WithEvents BTExp As System.Windows.Forms.Button
+    Friend WithEvents BTImport As System.Windows.Forms.Button
     Friend WithEvents PNLactivatelan As System.Windows.Forms.Panel
     Friend WithEvents BTExport As System.Windows.Forms.Button
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
@@ -980,7 +980,7 @@ Partial Class Switch
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents FDB As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageAdditional As System.Windows.Forms.TabPage
     Friend WithEvents Txtsuffix As System.Windows.Forms.MaskedTextBox
     Friend WithEvents CBSuff As System.Windows.Forms.CheckBox
     Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton

@@ -42,7 +42,7 @@ Partial Public Class Switch
     ''' Restores a chosen file over the profile file in the application folder. Nothing is reloaded
     ''' here, so the message asks for a restart.
     ''' </summary>
-    Private Sub BTExp_Click(sender As Object, e As EventArgs) Handles BTExp.Click
+    Private Sub BTExp_Click(sender As Object, e As EventArgs) Handles BTImport.Click
         ' Load the chosen file contents into a string using the GetFileContents function
         ' then write the LanSettings.xml file in the application path using SaveTextToFile function
         'Set open file dialog box

@@ -414,7 +414,7 @@ Partial Public Class Switch
         ToolTip.SetToolTip(BTForward, "Additional settings")
         ToolTip.SetToolTip(BTUtility, "PeldeVia Switcher tools")
         ToolTip.SetToolTip(BTExport, "Export PeldeVia Switcher settings")
-        ToolTip.SetToolTip(BTExp, "Import PeldeVia Switcher settings")
+        ToolTip.SetToolTip(BTImport, "Import PeldeVia Switcher settings")
         ToolTip.SetToolTip(BTUndo2, "Go back")
         ToolTip.Active = True
 
@@ -423,7 +423,7 @@ Partial Public Class Switch
         ' Only the profile list tab is left visible at start.
         ShowTabPage(TabPage1)
         HideTabPage(TabPage2)
-        HideTabPage(FDB)
+        HideTabPage(TabPageAdditional)
         HideTabPage(TabPage3)
 
     End Sub
