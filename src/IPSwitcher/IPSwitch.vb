@@ -31,11 +31,11 @@ Module IPSwitch
         Return AppDomain.CurrentDomain.BaseDirectory
     End Function '//AppPath
     ''' <summary>
-    ''' Returns False for digits, "." and backspace (Chr 8), which belong in an IP box, and True for
-    ''' any other keystroke.
+    ''' Returns False for digits, "." and backspace (ControlChars.Back), which belong in an IP box,
+    ''' and True for any other keystroke.
     ''' </summary>
     Public Function Check_IPtext(ByVal Varip As String) As Boolean
-        If IsNumeric(Varip) = True Or Varip = "." Or Varip = Chr(8) & Chr(8) Or Asc(Varip) = 8 Then
+        If IsNumeric(Varip) = True Or Varip = "." Or Varip = ControlChars.Back & ControlChars.Back Or Asc(Varip) = Asc(ControlChars.Back) Then
             Return False
         Else
             Return True
@@ -78,7 +78,6 @@ Module IPSwitch
         Dim objMO As ManagementObject
         Dim Nic_enabled As Byte
         Dim aryDns() As String = {}
-        Dim strTemp As String
 
         ' AdditionalSettings runs before the adapter loop, so the printer and drives from the
         ' profile are applied even when no adapter matches or the adapter is not IP-enabled.
@@ -131,11 +130,10 @@ Module IPSwitch
                                 End If
                                 'Set Netbios to Disable
                                 If Len(Trim(XmlTool.Netbios)) > 0 Then
-                                    strTemp = XmlTool.Netbios
                                     ' Profile text maps to TcpipNetbiosOptions: 0 follows DHCP, 1
                                     ' enables, 2 disables. Any other text leaves NetBIOS
                                     ' unchanged.
-                                    Select Case strTemp
+                                    Select Case XmlTool.Netbios
                                         Case "Netbios via DHCP"
                                             IPSwitch.setNetBios(XmlTool.NicName, 0)
                                         Case "Enable Netbios"
@@ -168,8 +166,7 @@ Module IPSwitch
                                 End If
                                 'Set Netbios to Disable
                                 If Len(Trim(XmlTool.Netbios)) > 0 Then
-                                    strTemp = XmlTool.Netbios
-                                    Select Case strTemp
+                                    Select Case XmlTool.Netbios
                                         Case "Netbios via DHCP"
                                             IPSwitch.setNetBios(XmlTool.NicName, 0)
                                         Case "Enable Netbios"
@@ -229,13 +226,12 @@ Module IPSwitch
         For Each objMo In objMoc
             If Replace(objMo("MacAddress"), ":", "") = Nic Then
                 Dim objNewIP As ManagementBaseObject
-                Dim objSetIP As ManagementBaseObject
                 Try
                     objNewIP = objMo.GetMethodParameters("EnableStatic")
                     ' One-element arrays give the adapter exactly this one address and mask.
                     objNewIP("IPAddress") = New String() {ip_address}
                     objNewIP("SubnetMask") = New String() {subnet_mask}
-                    objSetIP = objMo.InvokeMethod("EnableStatic", objNewIP, Nothing)
+                    objMo.InvokeMethod("EnableStatic", objNewIP, Nothing)
                 Catch ex As Exception
                     Throw
                 End Try
@@ -250,14 +246,13 @@ Module IPSwitch
         For Each objMo In objMoc
             If Replace(objMo("MacAddress"), ":", "") = NIC Then
                 Dim objNewGateway As ManagementBaseObject
-                Dim objSetGateway As ManagementBaseObject
                 Try
                     objNewGateway = objMo.GetMethodParameters("SetGateways")
                     objNewGateway("DefaultIPGateway") = New String() {gateway}
                     ' The metric array must be as long as the gateway array: one gateway, one
                     ' metric.
                     objNewGateway("GatewayCostMetric") = New Integer() {1}
-                    objSetGateway = objMo.InvokeMethod("SetGateways", objNewGateway, Nothing)
+                    objMo.InvokeMethod("SetGateways", objNewGateway, Nothing)
                 Catch ex As Exception
                     Throw
                 End Try
@@ -271,13 +266,12 @@ Module IPSwitch
 
         For Each objMo In objMoc
             If Replace(objMo("MacAddress"), ":", "") = NIC Then
-                Dim objNewWinsServer As ManagementBaseObject
-                Dim objSetWinsServer As ManagementBaseObject
+                Dim objNewDns As ManagementBaseObject
                 Try
-                    objNewWinsServer = objMo.GetMethodParameters("SetDNSServerSearchOrder")
+                    objNewDns = objMo.GetMethodParameters("SetDNSServerSearchOrder")
                     ' The array order is the resolver's search order, primary first.
-                    objNewWinsServer("DNSServerSearchOrder") = DNS
-                    objSetWinsServer = objMo.InvokeMethod("SetDNSServerSearchOrder", objNewWinsServer, Nothing)
+                    objNewDns("DNSServerSearchOrder") = DNS
+                    objMo.InvokeMethod("SetDNSServerSearchOrder", objNewDns, Nothing)
                 Catch ex As Exception
                     Throw
                 End Try
@@ -292,13 +286,12 @@ Module IPSwitch
         For Each objMo In objMoc
             If Replace(objMo("MacAddress"), ":", "") = NIC Then
                 Dim objNewWinsServer As ManagementBaseObject
-                Dim objSetWinsServer As ManagementBaseObject
                 Try
                     objNewWinsServer = objMo.GetMethodParameters("SetWINSServer")
                     objNewWinsServer.SetPropertyValue("WINSPrimaryServer", priWINS)
                     ' The secondary is sent even when blank.
                     objNewWinsServer.SetPropertyValue("WINSSecondaryServer", secWINS)
-                    objSetWinsServer = objMo.InvokeMethod("SetWINSServer", objNewWinsServer, Nothing)
+                    objMo.InvokeMethod("SetWINSServer", objNewWinsServer, Nothing)
                 Catch ex As Exception
                     Throw
                 End Try
@@ -313,12 +306,11 @@ Module IPSwitch
         For Each objMo In objMoc
             If Replace(objMo("MacAddress"), ":", "") = NIC Then
                 Dim objNewNetBios As ManagementBaseObject
-                Dim objSetNetBios As ManagementBaseObject
                 Try
                     objNewNetBios = objMo.GetMethodParameters("SetTcpipNetbios")
                     ' TcpipNetbiosOptions is a uint32 in WMI, hence the UInt32 parameter.
                     objNewNetBios("TcpipNetbiosOptions") = NBActive
-                    objSetNetBios = objMo.InvokeMethod("SetTcpipNetbios", objNewNetBios, Nothing)
+                    objMo.InvokeMethod("SetTcpipNetbios", objNewNetBios, Nothing)
                 Catch ex As Exception
                     Throw
                 End Try
@@ -337,7 +329,6 @@ Module IPSwitch
             MessageBox.Show("NIC not Found", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
         For Each nic As NetworkInterface In interfaces
-            Dim properties As IPInterfaceProperties = nic.GetIPProperties()
             If TipoOp = 1 Then ' only Wifi or Lan 
                 Select Case nic.NetworkInterfaceType.ToString
                     Case "Wireless80211"
@@ -371,13 +362,11 @@ Module IPSwitch
     End Function
     ' On formload split nic name
     Public Function GetMAC(ByVal NIC As String)
-        Dim strNic(1) As String
-        Dim nicname As String
+        Dim strNic() As String
         ' The MAC holds no dashes, so the text before the first "-" is the MAC. Example:
         ' "00AABB112233-Adapter" gives "00AABB112233".
         strNic = Split(NIC, "-")
-        nicname = strNic(0)
-        Return nicname
+        Return strNic(0)
     End Function
 
 #End Region
@@ -417,8 +406,6 @@ Module IPSwitch
                 MessageBox.Show("NIC not Found", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             For Each nic As NetworkInterface In interfaces
-                ' All properties.
-                Dim properties As IPInterfaceProperties = nic.GetIPProperties()
                 If nic.OperationalStatus.ToString = "Down" Or nic.NetworkInterfaceType = NetworkInterfaceType.Loopback Then
                     Continue For
                 Else
@@ -524,7 +511,7 @@ Module IPSwitch
         ' removal propagates after a COM object is released.
         If Directory.Exists(driveLetter) Then
             Try
-                net.RemoveNetworkDrive(driveLetter, Convert.ToBoolean(willForce), Convert.ToBoolean(isPersistent))
+                net.RemoveNetworkDrive(driveLetter, willForce, isPersistent)
             Finally
                 If Not net Is Nothing AndAlso Marshal.IsComObject(net) Then
                     'If is still active then release the COM object.
@@ -740,7 +727,6 @@ Module IPSwitch
         Dim arrSuffixes, arrItem
         Dim bFlag As Boolean
         Dim oReg, strKeyPath
-        Dim intDoesExists
         Dim strItem
 
         strTemp = STR_NEW_SUFFIXES
@@ -765,7 +751,7 @@ Module IPSwitch
             bFlag = False
             ' The trailing comma adds an empty item, so empty old entries count as present and are
             ' dropped. An empty SearchList therefore leaves just the new suffixes.
-            strItem = strTemp & "," & ""
+            strItem = strTemp & ","
             arrItem = Split(strItem, ",")
 
             For Each subitm In arrItem
@@ -776,7 +762,7 @@ Module IPSwitch
 
         Next
 
-        intDoesExists = oReg.RegWrite(strKeyPath, strTemp)
+        oReg.RegWrite(strKeyPath, strTemp)
     End Sub
 
     ''' <summary>
@@ -799,12 +785,12 @@ Module IPSwitch
     End Function
     Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByRef ErrInfo As String = "") As Boolean
         Dim bAns As Boolean = False
-        Dim objReader As StreamWriter
+        Dim objWriter As StreamWriter
         Try
             ' Overwrites any existing file. True only when the write and close both succeed.
-            objReader = New StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            objWriter = New StreamWriter(FullPath)
+            objWriter.Write(strData)
+            objWriter.Close()
             bAns = True
         Catch Ex As Exception
             ErrInfo = Ex.Message
