@@ -30,11 +30,11 @@ Public Class XmlTool
     ''' Table root and returns False, so callers load nothing on a first run.
     ''' </summary>
     Private Function CheckXmlSettings() As Boolean
-        Dim strPtah = App_Path() & "LanSettings.xml"
-        If System.IO.File.Exists(strPtah) Then
+        Dim strPath = App_Path() & "LanSettings.xml"
+        If System.IO.File.Exists(strPath) Then
             Return True
         Else
-            Dim writer As New XmlTextWriter(strPtah, System.Text.Encoding.UTF8)
+            Dim writer As New XmlTextWriter(strPath, System.Text.Encoding.UTF8)
             ' ... Write XML declaration.
             writer.WriteStartDocument(True)
             ' ... Use indentation.
@@ -53,14 +53,14 @@ Public Class XmlTool
     ''' </summary>
     Public Sub AddLanSetting()
         Try
-            Dim strPtah = App_Path() & "LanSettings.xml"
+            Dim strPath = App_Path() & "LanSettings.xml"
             Dim DnsSuffixElement As XmlNode
             Dim ElementIPAddress As XmlNode
             Dim ElementSubNetMask As XmlNode
             Dim ElementGateway As XmlNode
             Dim ElementDns As XmlNode
             Dim ElementDns2 As XmlNode
-            Dim ElementCPPrinter As XmlNode
+            Dim ElementCBPrinter As XmlNode
             Dim ElementName As XmlNode
             Dim ElementNicName As XmlNode
             Dim ElementNetworkdrive As XmlNode
@@ -75,7 +75,7 @@ Public Class XmlTool
             Dim myXmlDocument As New XmlDocument()
             ' External DTDs and entities in the file are not fetched while loading.
             myXmlDocument.XmlResolver = Nothing
-            myXmlDocument.Load(strPtah)
+            myXmlDocument.Load(strPath)
 
             'CREATE NODE LanSetting
             LANSetting = myXmlDocument.CreateNode(XmlNodeType.Element, "Lan", Nothing)
@@ -114,8 +114,8 @@ Public Class XmlTool
             ElementNetworkdrive2 = myXmlDocument.CreateElement("Networkdrive2")
             ElementNetworkdrive2.InnerText = NetworkDrive2
 
-            ElementCPPrinter = myXmlDocument.CreateElement("CBPrinter")
-            ElementCPPrinter.InnerText = CBPrinter
+            ElementCBPrinter = myXmlDocument.CreateElement("CBPrinter")
+            ElementCBPrinter.InnerText = CBPrinter
 
             ElementDnsDomain = myXmlDocument.CreateElement("DnsDomain")
             ElementDnsDomain.InnerText = DnsDomain
@@ -145,7 +145,7 @@ Public Class XmlTool
             LANSetting.AppendChild(ElementProxiPort)
             LANSetting.AppendChild(ElementNetworkdrive)
             LANSetting.AppendChild(ElementNetworkdrive2)
-            LANSetting.AppendChild(ElementCPPrinter)
+            LANSetting.AppendChild(ElementCBPrinter)
             LANSetting.AppendChild(ElementDnsDomain)
             LANSetting.AppendChild(ElementWins)
             LANSetting.AppendChild(ElementWins2)
@@ -153,7 +153,7 @@ Public Class XmlTool
             LANSetting.AppendChild(DnsSuffixElement)
             ' SET Node
             myXmlDocument.DocumentElement.AppendChild(LANSetting)
-            myXmlDocument.Save(strPtah)
+            myXmlDocument.Save(strPath)
             MessageBox.Show("Your settings are correctly saved", "PeldeVia Switcher", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch e As System.Exception
             ' Errors are only shown; the caller cannot tell that nothing was saved.
@@ -407,10 +407,6 @@ Public Class XmlTool
     ''' nothing is loaded.
     ''' </summary>
     Sub ReadXmlSettings(ByVal Opt As Integer, ByVal LanID As String)
-        Dim ds As New DataSet()
-        Dim rw As Integer = 0
-        Dim Item As Integer = 0
-        Dim Count As String = ""
         If CheckXmlSettings() = True Then
             If Opt = 0 Then
 
