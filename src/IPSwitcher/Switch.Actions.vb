@@ -142,8 +142,6 @@ Partial Public Class Switch
                 XmlTool.Gateway = ""
                 XmlTool.Dns = ""
                 XmlTool.Dns2 = ""
-                XmlTool.Dns2 = ""
-                XmlTool.Dns2 = ""
 
                 'setting proxi server
                 If CBProxi.Checked = False Then
@@ -839,7 +837,6 @@ Partial Public Class Switch
                 psi.RedirectStandardOutput = True
                 psi.Arguments = " -h " & Interval.Value & " """ & Replace(SolveIP(IPPing.Text), """", "") & """"
                 psi.WorkingDirectory = "C:\windows\system32"
-                Dim vbTab As Char = ChrW(116)
                 psi.FileName = "tracert"
                 myprocess.StartInfo = psi
                 myprocess.Start()

@@ -12,8 +12,7 @@ Partial Public Class Switch
         Try
             Dim myPath = App_Path() & "LanSettings.xml"
             ' Read File in a string 
-            Dim xmlStr As String = ""
-            GetFileContents(myPath, xmlStr)
+            GetFileContents(myPath)
             ' Configure save file dialog box 
             saveFileDialog.Title = "Save PeldeVia Switcher Lan Settings"
             saveFileDialog.DefaultExt = "xml"
@@ -62,8 +61,7 @@ Partial Public Class Switch
             If result = Windows.Forms.DialogResult.OK Then
                 ' Read File in a string 
                 Dim myPath = openFileDlg.FileName
-                Dim xmlStr As String = ""
-                GetFileContents(myPath, xmlStr)
+                GetFileContents(myPath)
                 ' Save Text To File 
                 SaveTextToFile(strContents, App_Path() & "LanSettings.xml", "")
                 openFileDlg.Dispose()
@@ -95,25 +93,25 @@ Partial Public Class Switch
             txtBox.Text = text
         End If
     End Sub
-    Public Delegate Sub SetResultsCallback(text2 As String, text3 As String, text4 As String, p3 As String, item As Integer)
+    Public Delegate Sub SetResultsCallback(replyTime As String, ttl As String, bufferSize As String, hostName As String, item As Integer)
     ''' <summary>
     ''' Fills row item: columns 1-4 get time, TTL, buffer size and host name, and column 5 gets an
     ''' icon. The row must already exist, because rows are added in BTscan_Click before the scan
     ''' starts.
     ''' </summary>
-    Private Sub SetResultsText(text2 As String, text3 As String, text4 As String, text5 As String, Optional item As Integer = -1)
+    Private Sub SetResultsText(replyTime As String, ttl As String, bufferSize As String, hostName As String, Optional item As Integer = -1)
         ' Called from the scanning thread, so the update is marshalled to the grid's UI thread.
         If ResultsListbox.InvokeRequired Then
             Dim MyItem As New SetResultsCallback(AddressOf SetResultsText)
-            Me.ResultsListbox.Invoke(MyItem, text2, text3, text4, text5, item)
+            Me.ResultsListbox.Invoke(MyItem, replyTime, ttl, bufferSize, hostName, item)
         Else
-            ResultsListbox(1, item).Value = text2
-            ResultsListbox(2, item).Value = text3
-            ResultsListbox(3, item).Value = text4
-            ResultsListbox(4, item).Value = text5
+            ResultsListbox(1, item).Value = replyTime
+            ResultsListbox(2, item).Value = ttl
+            ResultsListbox(3, item).Value = bufferSize
+            ResultsListbox(4, item).Value = hostName
             ' The literal "No Reply" picks the failure icon and must match the text passed by
             ' ScanIPAddresses.
-            If text2 = "No Reply" Then
+            If replyTime = "No Reply" Then
                 ResultsListbox.Rows(item).Cells(5).Value = My.Resources.delete16
             Else
                 ResultsListbox.Rows(item).Cells(5).Value = My.Resources.accept16
@@ -136,22 +134,22 @@ Partial Public Class Switch
     ''' </summary>
     Private Sub ScanIPAddresses(stateInfo As Object)
         Dim ping As System.Net.NetworkInformation.Ping = New System.Net.NetworkInformation.Ping()
-        Dim PingResult As System.Net.NetworkInformation.PingReply = Nothing
+        Dim reply As System.Net.NetworkInformation.PingReply = Nothing
         Dim rowIndex As Integer
 
         For x As Integer = VarFromIp To VartoIp
             ' Set the current IP Address value based on the X parameter
-            Dim targetAddress As System.Net.IPAddress = System.Net.IPAddress.Parse(VarIpMask & "." & x)
+            Dim targetAddress As System.Net.IPAddress = System.Net.IPAddress.Parse(VarIpPrefix & "." & x)
             ' Cleared so a failed send is never judged by the previous address's reply.
-            PingResult = Nothing
+            reply = Nothing
             Try
-                PingResult = ping.Send(targetAddress, 1000)
+                reply = ping.Send(targetAddress, 1000)
             Catch ex As System.Net.NetworkInformation.PingException
             End Try
 
-            If PingResult IsNot Nothing AndAlso PingResult.Status = Net.NetworkInformation.IPStatus.Success Then
+            If reply IsNot Nothing AndAlso reply.Status = Net.NetworkInformation.IPStatus.Success Then
                 ' The host device was found, so gather available information from it.
-                SetResultsText(PingResult.RoundtripTime & " ms", PingResult.Options.Ttl.ToString(), PingResult.Buffer.Length.ToString(), GetHostName(VarIpMask & "." & x, ""), rowIndex)
+                SetResultsText(reply.RoundtripTime & " ms", reply.Options.Ttl.ToString(), reply.Buffer.Length.ToString(), GetHostName(VarIpPrefix & "." & x, ""), rowIndex)
             Else
                 ' The host device could not be found.
                 SetResultsText("No Reply", "", "", "", rowIndex)
@@ -264,7 +262,7 @@ Partial Public Class Switch
             ' Setup the listview columns
             SetupListviewColumns()
             Dim myArray As Array = Split(FromIP.Text, ".")
-            VarIpMask = myArray(0) & "." & myArray(1) & "." & myArray(2)
+            VarIpPrefix = myArray(0) & "." & myArray(1) & "." & myArray(2)
             VarFromIp = myArray(3)
             ' Only the last octet of ToIP is used, so the range always stays inside FromIP's first
             ' three octets.
@@ -274,7 +272,7 @@ Partial Public Class Switch
             ResultsListbox.Rows.Clear()
             ' If VarFromIp exceeds VartoIp, no rows are added and the scan loop runs zero times.
             For x As Integer = VarFromIp To VartoIp
-                ResultsListbox.Rows.Add(VarIpMask & "." & x)
+                ResultsListbox.Rows.Add(VarIpPrefix & "." & x)
             Next x
 
             myThread.Start()

@@ -204,8 +204,8 @@ Partial Public Class Switch
     Private Sub BTEdit_Click(sender As Object, e As System.EventArgs) Handles BTEdit.Click
 
         Try
-            Dim i As Integer = Nothing
-            Dim GetNicDisplayName As ArrayList = Nothing
+            Dim i As Integer
+            Dim NicNames As ArrayList
 
             'Clean Lan name
             IPSwitch.LanID = ""
@@ -237,8 +237,8 @@ Partial Public Class Switch
                     ' error is ignored, so CBNic keeps whatever selection it already had.
                     Try
                         'Verify NIC avaibility
-                        GetNicDisplayName = IPSwitch.GetNICNames(0, XmlTool.NicName)
-                        CBNic.SelectedItem = GetNicDisplayName(0)
+                        NicNames = IPSwitch.GetNICNames(0, XmlTool.NicName)
+                        CBNic.SelectedItem = NicNames(0)
 
                     Catch ex As Exception
                     End Try
@@ -349,7 +349,7 @@ Partial Public Class Switch
 
     Private Sub BTDelete_Click(sender As Object, e As System.EventArgs) Handles BTDelete.Click
         Dim Risp As DialogResult
-        Dim i As Integer = Nothing
+        Dim i As Integer
 
         'Clean Lan name
         IPSwitch.LanID = ""

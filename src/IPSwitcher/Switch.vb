@@ -96,7 +96,7 @@ Partial Public Class Switch
     ''' A Dim at class level is Private. These values stay 0 or Nothing until a scan assigns them.
     ''' </summary>
     Dim VartoIp As Integer
-    Dim VarIpMask As String
+    Dim VarIpPrefix As String
     ''' <summary>
     ''' Stays Nothing until a thread is created, so it must be checked before use.
     ''' </summary>
